@@ -5,7 +5,7 @@ Public  Class Form1
     Inherits System.Windows.Forms.Form
 
     Dim strAppDir As String = System.IO.Path.GetDirectoryName( _
-    Assembly.GetExecutingAssembly().GetName().CodeBase)
+    Assembly.GetExecutingAssembly().Location)
     Dim glav As String = ""
     Dim img As Bitmap
 
